@@ -30,6 +30,7 @@ Public Class LauncherTests
     End Sub
 
     Private Function Open() As Form1
+        ' Application.Run gives the UI thread this context, so the downloads' events come back to it.
         SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
         answerer.Start()
         Dim form As New Form1()
