@@ -426,7 +426,10 @@ Public Class Form1
                                                      End Sub
 
             ' Télécharge le fichier de façon asynchrone
-            Await client.DownloadFileTaskAsync(New Uri(fileUrl), savePath)
+            Try
+                Await client.DownloadFileTaskAsync(New Uri(fileUrl), savePath)
+            Catch ex As WebException
+            End Try
         End Using
     End Sub
 
@@ -463,7 +466,10 @@ Public Class Form1
                                                          End If
                                                      End Sub
 
-            Await client.DownloadFileTaskAsync(New Uri(fileUrl), savePath)
+            Try
+                Await client.DownloadFileTaskAsync(New Uri(fileUrl), savePath)
+            Catch ex As WebException
+            End Try
         End Using
     End Sub
 

@@ -6,6 +6,7 @@ Public Class LauncherTests
     Private ReadOnly messages As New List(Of String)
     Private ReadOnly answerer As New Windows.Forms.Timer With {.Interval = 50}
     Private reply As DialogResult = DialogResult.OK
+    Private ReadOnly thrown As New List(Of Exception)
     Private ReadOnly downloads As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "Downloads")
 
     Public Sub New()
@@ -29,9 +30,28 @@ Public Class LauncherTests
         File.Delete(Path.Combine(downloads, "aionhof.zip"))
     End Sub
 
+    ' Application.Run gives the UI thread a WindowsFormsSynchronizationContext, so the downloads'
+    ' events come back to it. What a callback posted to it throws, .NET Framework reports as
+    ' unhandled and Mono drops unseen; this context hands on to it and keeps what is thrown.
+    Private Class UiContext
+        Inherits SynchronizationContext
+        Private ReadOnly ui As New WindowsFormsSynchronizationContext()
+        Public Thrown As List(Of Exception)
+
+        Public Overrides Sub Post(d As SendOrPostCallback, state As Object)
+            ui.Post(Sub(s)
+                        Try
+                            d(s)
+                        Catch ex As Exception
+                            Thrown.Add(ex)
+                        End Try
+                    End Sub, state)
+        End Sub
+    End Class
+
     Private Function Open() As Form1
-        ' Application.Run gives the UI thread this context, so the downloads' events come back to it.
-        SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+        WindowsFormsSynchronizationContext.AutoInstall = False ' else each new control puts Mono's back
+        SynchronizationContext.SetSynchronizationContext(New UiContext With {.Thrown = thrown})
         answerer.Start()
         Dim form As New Form1()
         form.Show()
@@ -130,6 +150,8 @@ Public Class LauncherTests
         Dim form = Open()
         Dim files As New Dictionary(Of String, Byte())
         Using Serve(files)
+            Raise(form, "wow_dl")
+            Pump(Function() Not form.Controls("ProgressBar1").Visible)
             Raise(form, "aion_dl")
             Pump(Function() Not form.Controls("ProgressBar2").Visible)
             Assert.Empty(messages)
@@ -138,6 +160,7 @@ Public Class LauncherTests
             Pump(Function() messages.Count > 0)
         End Using
         Assert.Equal({"Aion téléchargé !"}, messages)
+        Assert.Empty(thrown)
         Assert.Equal(New Byte() {4, 5}, File.ReadAllBytes(Path.Combine(downloads, "aionhof.zip")))
     End Sub
 
