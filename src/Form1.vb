@@ -204,16 +204,14 @@ Public Class Form1
     End Sub
 
     Private Sub wow_play_Click(sender As Object, e As EventArgs) Handles wow_play.Click
-        Dim gamePath As String = "wotlk/Wow.exe"
+        Dim gamePath As String = System.IO.Path.Combine(Application.StartupPath, "wotlk/Wow.exe")
 
-        ' "wotlk/Wow.exe" is relative, so it resolves against the process's current directory, not
-        ' Application.StartupPath as the cache and realmlist paths do.
         If IO.File.Exists(gamePath) Then
             Try
                 Dim gameProcess As New Process()
                 gameProcess.StartInfo.FileName = gamePath
-                ' GetDirectoryName("wotlk/Wow.exe") gives "wotlk", so the game starts in its own
-                ' folder and finds its data files there.
+                ' GetDirectoryName gives the wotlk folder, so the game starts in its own folder and
+                ' finds its data files there.
                 gameProcess.StartInfo.WorkingDirectory = IO.Path.GetDirectoryName(gamePath)
                 gameProcess.Start()
 
@@ -349,13 +347,13 @@ Public Class Form1
     End Sub
 
     Private Sub aion_play_Click(sender As Object, e As EventArgs) Handles aion_play.Click
-        Dim gamePath As String = "aion/aion.exe"
+        Dim gamePath As String = System.IO.Path.Combine(Application.StartupPath, "aion/aion.exe")
 
         If IO.File.Exists(gamePath) Then
             Try
                 Dim gameProcess As New Process()
                 gameProcess.StartInfo.FileName = gamePath
-                ' GetDirectoryName("aion/aion.exe") gives "aion", the folder the game starts in.
+                ' GetDirectoryName gives the aion folder, the one the game starts in.
                 gameProcess.StartInfo.WorkingDirectory = IO.Path.GetDirectoryName(gamePath)
                 gameProcess.Start()
 

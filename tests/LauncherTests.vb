@@ -230,26 +230,18 @@ Public Class LauncherTests
 
     <Fact>
     Public Sub PlayStartsTheClientInItsFolderAndCloses()
-        Dim work = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-        Dim client = Path.Combine(work, "wotlk", "Wow.exe")
+        Dim client = Path.Combine(Application.StartupPath, "wotlk", "Wow.exe")
         Directory.CreateDirectory(Path.GetDirectoryName(client))
         File.WriteAllText(client, "#!/bin/sh" & vbLf & "pwd > started" & vbLf)
         Process.Start("chmod", "+x " & client).WaitForExit()
-        Dim before = Environment.CurrentDirectory
-        Environment.CurrentDirectory = work
-        Try
-            Dim form = Open()
-            Raise(form, "aion_play")
-            Assert.Equal({"Le fichier aion.exe est introuvable !"}, messages)
-            Raise(form, "wow_play")
-            Assert.True(form.IsDisposed)
-            Dim started = Path.Combine(work, "wotlk", "started")
-            Pump(Function() File.Exists(started) AndAlso New FileInfo(started).Length > 0)
-            Assert.Equal(Path.GetDirectoryName(client), File.ReadAllText(started).Trim())
-        Finally
-            Environment.CurrentDirectory = before
-            Directory.Delete(work, True)
-        End Try
+        Dim form = Open()
+        Raise(form, "aion_play")
+        Assert.Equal({"Le fichier aion.exe est introuvable !"}, messages)
+        Raise(form, "wow_play")
+        Assert.True(form.IsDisposed)
+        Dim started = Path.Combine(Path.GetDirectoryName(client), "started")
+        Pump(Function() File.Exists(started) AndAlso New FileInfo(started).Length > 0)
+        Assert.Equal(Path.GetDirectoryName(client), File.ReadAllText(started).Trim())
     End Sub
 
     <Fact>
