@@ -491,6 +491,7 @@ Public Class Form1
             End If
 
         Catch ex As Exception
+            MessageBox.Show("Erreur WebView2 : " & ex.Message)
         End Try
     End Sub
 End Class
